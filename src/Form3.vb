@@ -1,0 +1,458 @@
+Imports System.Globalization
+Partial Public Class Form3
+    Private i_valeur As Integer
+    Private s_valeur As String
+    Private b_valeur As Boolean
+
+    ''' <summary>
+    ''' Load and the timer Tick are wired here, not with Handles. Adding a Handles clause to either
+    ''' would make it run twice.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+        AddHandler Me.Load, AddressOf Form3_Load
+        AddHandler tmTime.Tick, AddressOf tmTime_Tick
+    End Sub
+
+    'OK
+    '---------------------------------------------
+    ' OS LANGUAGE
+    '---------------------------------------------
+    Private Function GetOSLanguage() As String
+        ' InstalledUICulture is the language Windows was installed in, not the user's current
+        ' display language. The result is a tag such as "fr-FR".
+        Return System.Globalization.CultureInfo.InstalledUICulture.IetfLanguageTag
+    End Function
+    'OK
+    '-----------------------------------------
+    'AFFICHER UNE BULLE D'INFORMATION
+    '-----------------------------------------
+    Sub Afficher_Info_bulle(ByVal titre As String, ByVal message As String)
+        ' With strings, VB compares Nothing as an empty string, so an empty title or message also
+        ' skips the balloon.
+        If titre <> Nothing And message <> Nothing Then
+            ntInc.BalloonTipTitle = titre
+            ntInc.BalloonTipText = message
+            ntInc.ShowBalloonTip(5000)
+        End If
+    End Sub
+
+    Private Sub DataFolder_DEF()
+        Try
+            'On recupère la version de l'application
+            Dim m_version As String
+            Dim m_tab() As String
+            m_version = My.Application.Info.Version.ToString
+            'On crée le dossier des données
+            m_tab = Split(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData, m_version)
+            'On supprime l'ancien dossier
+            DIR_ALLUSERDATA = Good_DIR(m_tab(0))
+            ' DIR_ALLUSERDATA is set before this deletion, so the versioned folder can go while
+            ' the parent is kept. Errors here are shown in a message box, not thrown.
+            Effacer_repertorie(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData)
+            'On crée le nouveau dossier
+            Creation_repertoire(DIR_ALLUSERDATA)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The timer is stopped first so no tick changes the wallpaper while settings, index and
+    ''' database are being reset. It is started again only after the final change.
+    ''' </summary>
+    Sub INITIALISATION_ZAPWALLPAPER()
+        'ON DESACTIVE LE TIMER
+        Actualiser_Affichage_Temps(False)
+        'On charge les donnees par default
+        ecrireINI_utilisateur()
+        'RAZ d'index
+        s_image_index = 0
+        ' Str puts a leading space before non-negative numbers, so the INI gets " 0", not "0".
+        ' Readers of NUM must allow for it.
+        ecrireINI(Fich_Config_INI, "Index", "NUM", Str(s_image_index))
+        ecrireINI(Fich_Config_INI, "Index", "NAME", NomFichier_en_fond_ecran)
+        'ON CREER LA BASE DE DONNEES
+        Sauvegarder_Configuration(ImageFolder)
+        'ON AFFICHE LES OPTIONS
+        Afficher_Options()
+        'ON AFFICHE LE MESSAGE
+        Afficher_Info_bulle("ZapWallPaper Classic - " + String.Format("{0}", My.Application.Info.Version.ToString), Lang_Form2(17))
+        ' Ballon_Tip is written as 0 only after the balloon has been shown.
+        ecrireINI(Fich_Config_INI, "Param", "Ballon_Tip", Str(0))
+        'ON CHANGE DE WALLPAPER
+        ZapWallPaper()
+        'ON ACTIVE LE TIMER
+        Actualiser_Affichage_Temps(True)
+    End Sub
+
+    Sub MAJ_Autostart_with_windows(ByVal val As Integer)
+        Try
+            Dim reg As Microsoft.Win32.RegistryKey = _
+            Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
+            If val = 1 Then
+                reg.SetValue(Application.ProductName, _
+                   Application.ExecutablePath)
+            Else
+                ' Any value other than 1 leaves the Run entry in place with an empty path. All
+                ' failures are ignored, including a Run key that cannot be opened.
+                reg.SetValue(Application.ProductName, "")
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    'OK
+    '-----------------------------------------
+    'AFFICHER LES OPTIONS
+    '-----------------------------------------
+    Private Sub Afficher_Options()
+        OptionsToolStripMenuItem.Text = Lang_Form3(1)
+        UpdateDatabaseToolStripMenuItem.Text = Lang_Form3(9)
+        OuvrirToolStripMenuItem.Text = Lang_Form1(6)
+        RandomChangeToolStripMenuItem.Text = Lang_Form2(11)
+        PlayingSoundToolStripMenuItem.Text = Lang_Form3(6)
+        ClockToolStripMenuItem.Text = Lang_Form3(10)
+        WallpaperToolStripMenuItem.Text = Lang_Form3(11)
+        AutomatiqueChangeToolStripMenuItem.Text = Lang_Form3(3)
+        WallpaperPreviousToolStripMenuItem.Text = Lang_Form3(7)
+        ChangeWallpaperToolStripMenuItem.Text = Lang_Form3(8)
+        LanguageToolStripMenuItem.Text = Lang_Form3(2)
+        ' All five are cleared first so the previous language does not stay checked.
+        EnglishToolStripMenuItem.Checked = False
+        FrenchToolStripMenuItem.Checked = False
+        SpanishToolStripMenuItem.Checked = False
+        ItalianToolStripMenuItem.Checked = False
+        DeutchToolStripMenuItem.Checked = False
+        ' Spanish is stored as "sp", not "es". Any unknown code checks English, so exactly one
+        ' language is always checked.
+        Select Case Langue
+            Case "en"
+                EnglishToolStripMenuItem.Checked = True
+            Case "fr"
+                FrenchToolStripMenuItem.Checked = True
+            Case "sp"
+                SpanishToolStripMenuItem.Checked = True
+            Case "it"
+                ItalianToolStripMenuItem.Checked = True
+            Case "de"
+                DeutchToolStripMenuItem.Checked = True
+            Case Else
+                EnglishToolStripMenuItem.Checked = True
+        End Select
+        AProposToolStripMenuItem.Text = Lang_Form3(4)
+        AideToolStripMenuItem.Text = Lang_Form3(12)
+        QuitterToolStripMenuItem2.Text = Lang_Form3(5)
+    End Sub
+
+    'OK
+    '---------------------------------------------
+    'FERMETURE DE L'APPLICATION
+    '---------------------------------------------
+    Private Sub Form3_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' Closing the form and the Quit item both end in Quitter.
+        Quitter()
+    End Sub
+
+    'OK
+    '---------------------------------------------
+    'DOUBLE CLIC SUR L'ICONE DANS LA BARRE DES TACHES
+    '---------------------------------------------
+    Private Sub ntInc_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ntInc.MouseDoubleClick
+        'double click gauche avec la souris
+        If e.Button = MouseButtons.Left Then
+            ' t_change is zeroed both before and after, so it ends at 0 whatever the change does
+            ' to it.
+            t_change = 0
+            ' With no images, only the error and the image folder are shown. The wallpaper is not
+            ' touched.
+            If nb_images = 0 Then
+                MsgBox(Lang_Form1(5) + vbCrLf + ImageFolder, MsgBoxStyle.Critical)
+            Else
+                changement_wallpaper()
+            End If
+            t_change = 0
+        End If
+    End Sub
+
+    'OK
+    '---------------------------------------------
+    'CHANGEMENT DE WALLAPAPER
+    '---------------------------------------------
+    Sub changement_wallpaper()
+        'depart_form_carousel
+        b_ACTION_EN_COURS = True
+        Form1.Close()
+        ZapWallPaper()
+        'audio
+        If JouerSon_Wallpaper = True And System.IO.File.Exists(Repertoire_application + "CARILLON.WAV") Then
+            My.Computer.Audio.Play(Repertoire_application + "CARILLON.WAV")
+        End If
+        b_ACTION_EN_COURS = False
+
+    End Sub
+    'OK
+    '---------------------------------------------
+    'ACTUALISATION DU OLL DES RESSOURCES
+    '---------------------------------------------
+    Public Sub Actualiser_Affichage_Temps(ByVal b_timer As Boolean)
+        'Ressourcer
+        tmTime.Enabled = b_timer
+        ' c_temps is reloaded from TempsChange on every call, so each toggle or rebuild starts the
+        ' countdown again.
+        c_temps = TempsChange
+        If Form1_open = False And Form2_open = False Then
+            If AutoChangement = True Then
+                ' NotifyIcon.Text throws if longer than 63 characters, so each translation of
+                ' Lang_Message(3), plus the minutes, must fit. With c_temps = 15 the text ends in
+                ' " ~15 min".
+                ntInc.Text = "ZapWallPaper - " + Lang_Message(3) + " ~" + CStr(c_temps) + " min"
+                ntInc.Icon = My.Resources.BE_SCREEN_AUTO
+            Else
+                ntInc.Icon = My.Resources.BE_SCREEN_STOP
+                ntInc.Text = "ZapWallPaper"
+            End If
+        Else
+            ntInc.Icon = My.Resources.BE_SCREEN_CONF
+            ntInc.Text = "ZapWallPaper"
+        End If
+        RandomChangeToolStripMenuItem.Checked = AutoAleatoire
+        ClockToolStripMenuItem.Checked = JouerSon_Clock
+        WallpaperToolStripMenuItem.Checked = JouerSon_Wallpaper
+        AutomatiqueChangeToolStripMenuItem.Checked = AutoChangement
+        SetProcessWorkingSetSize()
+    End Sub
+
+    'OK
+    '---------------------------------------------
+    'FORMULAIRE -> Change or scan image
+    '---------------------------------------------
+    Private Sub OuvrirToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OuvrirToolStripMenuItem.Click
+        ' Form1_open makes this item a toggle: a second click closes the window.
+        If Form1_open = True Then
+            Form1.Close()
+        Else
+            Form1.Show()
+        End If
+    End Sub
+
+    'OK
+    '---------------------------------------------
+    'FORMULAIRE -> OPTIONS
+    '---------------------------------------------
+    Private Sub OptionsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OptionsToolStripMenuItem.Click
+        If Form2_open = True Then
+            Form2.Close()
+        Else
+            Form2.Show()
+        End If
+    End Sub
+
+    'OK
+    '----------------------------------------------
+    'FORMULAIRE -> A PROPOS
+    '----------------------------------------------
+    Private Sub AProposToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AProposToolStripMenuItem.Click
+        About.Show()
+    End Sub
+
+    'OK
+    '---------------------------------------------
+    'CHANGEMENT DE LANGUE
+    '---------------------------------------------
+    Private Sub INIT_Langue()
+        ' The open state is saved before closing so the same windows can be reopened in the new
+        ' language.
+        Dim open1 As Boolean, open2 As Boolean
+        open1 = Form1_open
+        open2 = Form2_open
+        'on ferme les formulaires
+        If Form1_open = True Then
+            Form1.Close()
+        End If
+        If Form2_open = True Then
+            Form2.Close()
+        End If
+        About.Close()
+        ' Change_Langue must run before Afficher_Options, which reads the new texts and Langue.
+        Change_Langue()
+        Afficher_Options()
+        If open1 Then
+            Form1.Show()
+        End If
+        If open2 Then
+            Form2.Show()
+        End If
+    End Sub
+
+    'OK
+    '------------------------------------------
+    'OPTION -> ENGLISH
+    '------------------------------------------
+    Private Sub EnglishToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles EnglishToolStripMenuItem.Click
+        ' Langue must be set before INIT_Langue, which reads it through Afficher_Options.
+        Langue = "en"
+        INIT_Langue()
+    End Sub
+
+    'OK
+    '------------------------------------------
+    'OPTION -> FRENCH
+    '------------------------------------------
+    Private Sub FrenchToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FrenchToolStripMenuItem.Click
+        Langue = "fr"
+        INIT_Langue()
+    End Sub
+
+    'OK
+    '------------------------------------------
+    'OPTION -> SPANISH
+    '------------------------------------------
+    Private Sub SpanishToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SpanishToolStripMenuItem.Click
+        Langue = "sp"
+        INIT_Langue()
+    End Sub
+
+    'OK
+    '------------------------------------------
+    'OPTION -> ITALIAN
+    '------------------------------------------
+    Private Sub ItalianToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ItalianToolStripMenuItem.Click
+        Langue = "it"
+        INIT_Langue()
+    End Sub
+
+
+    'OK
+    '------------------------------------------
+    'OPTION -> DEUTSH
+    '------------------------------------------
+    Private Sub DeutchToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeutchToolStripMenuItem.Click
+        Langue = "de"
+        INIT_Langue()
+    End Sub
+
+    'OK
+    '----------------------------------------------
+    'FORMULAIRE -> QUITTER
+    '----------------------------------------------
+    Private Sub QuitterToolStripMenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles QuitterToolStripMenuItem2.Click
+        Quitter()
+    End Sub
+
+    'OK
+    '---------------------------------------------------
+    'OPTION -> Jouer le son de l'horloge
+    '---------------------------------------------------
+    Private Sub ClockToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ClockToolStripMenuItem.Click
+        If JouerSon_Clock = True Then
+            JouerSon_Clock = False
+        Else
+            JouerSon_Clock = True
+        End If
+        ' Only the menu check is refreshed here. The icon and tooltip are not updated.
+        ClockToolStripMenuItem.Checked = JouerSon_Clock
+    End Sub
+
+    'OK
+    '--------------------------------------------------
+    'OPTION -> Jouer un son lors du changement d'image
+    '--------------------------------------------------
+    Private Sub WallpaperToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles WallpaperToolStripMenuItem.Click
+        If JouerSon_Wallpaper = True Then
+            JouerSon_Wallpaper = False
+        Else
+            JouerSon_Wallpaper = True
+        End If
+        WallpaperToolStripMenuItem.Checked = JouerSon_Wallpaper
+    End Sub
+
+    'OK
+    '-------------------------------------------
+    'OPTION -> changer de wallpaper
+    '-------------------------------------------
+    Private Sub ChangeWallpaperToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChangeWallpaperToolStripMenuItem.Click
+        'on change
+        changement_wallpaper()
+    End Sub
+
+    'OK
+    '-------------------------------------------
+    'PREVIOUS IMAGE 
+    '-------------------------------------------
+    Private Sub WallpaperPreviousToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles WallpaperPreviousToolStripMenuItem.Click
+        'on change
+        Form1.Close()
+        Previous()
+        'audio
+        If JouerSon_Wallpaper = True And System.IO.File.Exists(Repertoire_application + "CARILLON.WAV") Then
+            My.Computer.Audio.Play(Repertoire_application + "CARILLON.WAV")
+        End If
+    End Sub
+
+    'OK
+    '-------------------------------------------
+    'FONCTION ZOUTILS -> Actif/desactif le changement automatique
+    '-------------------------------------------
+    Private Sub AutomatiqueChangeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AutomatiqueChangeToolStripMenuItem.Click
+        If AutoChangement = True Then
+            AutoChangement = False
+        Else
+            AutoChangement = True
+        End If
+        ' Passing True restarts the timer and refreshes the icon, tooltip and menu checks from the
+        ' new flag.
+        Actualiser_Affichage_Temps(True)
+    End Sub
+
+    'OK
+    '-------------------------------------------
+    'FONCTION ZOUTILS -> Actif/desactif le changement aleatoire
+    '-------------------------------------------
+    Private Sub RandomChangeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RandomChangeToolStripMenuItem.Click
+        If AutoAleatoire = True Then
+            AutoAleatoire = False
+        Else
+            AutoAleatoire = True
+        End If
+        Actualiser_Affichage_Temps(True)
+    End Sub
+
+    'OK
+    '-------------------------------------------
+    'FONCTION ZOUTILS -> MISE A JOUR DE LA BASE DE DONNEES
+    '-------------------------------------------
+    Private Sub UpdateDatabaseToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles UpdateDatabaseToolStripMenuItem.Click
+        ' The timer is off during the rebuild so no change uses a half-built list. Form1 is
+        ' reopened only if it was open, so it shows the new list.
+        Actualiser_Affichage_Temps(False)
+        Sauvegarder_Configuration(ImageFolder)
+        If Form1_open = True Then
+            Form1.Close()
+            Form1.Show()
+        End If
+        Actualiser_Affichage_Temps(True)
+    End Sub
+
+    'OK
+    '-------------------------------------------
+    'VISITER LE SITE INTERNET
+    '-------------------------------------------
+    Private Sub Acces_WEB(ByVal adresse As String)
+        Try
+            ' Opening a URL this way relies on the shell to start the default browser. Close only
+            ' releases the handle and leaves the browser running.
+            Dim test As New Process
+            test.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+            test.StartInfo.FileName = adresse
+            test.Start()
+            test.Close()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub AideToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AideToolStripMenuItem.Click
+        Acces_WEB("http://www.wallpaper-help.example/blog/help/")
+    End Sub
+End Class

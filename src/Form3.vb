@@ -16,6 +16,109 @@ Partial Public Class Form3
 
     'OK
     '---------------------------------------------
+    'DEMARRAGE DE L'APPLICATION
+    '---------------------------------------------
+    Private Sub Form3_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Repertoire_application = Good_DIR(My.Application.Info.DirectoryPath)
+        exedir = Repertoire_application
+        DataFolder_DEF()
+        Repertoire_utilisateur = Good_DIR(System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "ZWPClassic"))
+        Creation_repertoire(Repertoire_utilisateur)
+        Fich_Config_INI = Repertoire_utilisateur & "ZWPClassic.ini"
+
+        'Langue : celle du systeme au premier demarrage
+        Langue = lireINI(Fich_Config_INI, "Param", "Langue")
+        If Langue = "" Then
+            Langue = Microsoft.VisualBasic.Left(GetOSLanguage(), 2)
+            If Langue = "es" Then Langue = "sp"
+        End If
+        Change_Langue()
+        Afficher_Options()
+
+        'Lecture des parametres (la valeur par defaut est ecrite si elle manque)
+        Dim dossier_defaut As String = DIR_ALLUSERDATA
+        If System.IO.Directory.Exists(exedir & "Other\Photos") Then dossier_defaut = Good_DIR(exedir & "Other\Photos")
+        b_Sub_Directory_images = lireINI_DEF(Fich_Config_INI, "Param", "Sub_Directory_images", "False")
+        UpDate_Start = lireINI_DEF(Fich_Config_INI, "Param", "UpDate_Start", "False")
+        ImageFolder = lireINI_DEF(Fich_Config_INI, "Param", "ImageFolder", dossier_defaut)
+        ForcerRESOL = lireINI_DEF(Fich_Config_INI, "Param", "ForcerRESOL", "False")
+        ResolutionMAX = lireINI_DEF(Fich_Config_INI, "Param", "ResolutionMAX", "0")
+        b_Change_Start = lireINI_DEF(Fich_Config_INI, "Param", "Change_Start", "False")
+        b_FileName = lireINI_DEF(Fich_Config_INI, "Param", "FileName", "True")
+        Choice_Title = lireINI_DEF(Fich_Config_INI, "Param", "Choice_Title", "1")
+        b_Around = lireINI_DEF(Fich_Config_INI, "Param", "Around", "True")
+        Choice_Around = lireINI_DEF(Fich_Config_INI, "Param", "Choice_Around", "5")
+        TempsChange = lireINI_DEF(Fich_Config_INI, "Param", "TempsChange", "15")
+        Choix_temps = lireINI_DEF(Fich_Config_INI, "Param", "TempsChoix", "0")
+        AutoAleatoire = lireINI_DEF(Fich_Config_INI, "Param", "AutoAleatoire", "False")
+        NonFormatPortrait = lireINI_DEF(Fich_Config_INI, "Param", "NonFormatPortrait", "False")
+        JouerSon_Clock = lireINI_DEF(Fich_Config_INI, "Param", "JouerSonClock", "False")
+        JouerSon_Wallpaper = lireINI_DEF(Fich_Config_INI, "Param", "JouerSonWallpaper", "False")
+        TRES_PETIT = lireINI_DEF(Fich_Config_INI, "Param", "TRES_PETIT", "128")
+        PETIT = lireINI_DEF(Fich_Config_INI, "Param", "PETIT", "2")
+        NORMAL = lireINI_DEF(Fich_Config_INI, "Param", "NORMAL", "1")
+        GRAND = lireINI_DEF(Fich_Config_INI, "Param", "GRAND", "0")
+        AutoChangement = lireINI_DEF(Fich_Config_INI, "Param", "AutoChangement", "False")
+        StartMin = lireINI_DEF(Fich_Config_INI, "Param", "StartMin", "True")
+        AutoStart = lireINI_DEF(Fich_Config_INI, "Param", "AutoStart", "False")
+        DisplayAsWallpaper = lireINI_DEF(Fich_Config_INI, "Param", "DisplayAsWallpaper", "False")
+        DisplayDefWallpaper = lireINI_DEF(Fich_Config_INI, "Param", "DisplayDefWallpaper", "False")
+        Delay_reel = lireINI_DEF(Fich_Config_INI, "Param", "Delay", "3")
+        Fich_Mask = lireINI(Fich_Config_INI, "Param", "Mask")
+        s_image_index = Val(lireINI(Fich_Config_INI, "Index", "NUM"))
+        NomFichier_en_fond_ecran = lireINI(Fich_Config_INI, "Index", "NAME")
+
+        'Fichiers de travail des effets
+        Fond_filtre = Repertoire_utilisateur & "Fond_filtre.png"
+        Fond_filtre_2 = Repertoire_utilisateur & "Fond_filtre_2.png"
+        WallPaper = Repertoire_utilisateur & "WallPaper.bmp"
+        Photo_source = Repertoire_utilisateur & "Photo_source.png"
+        Photo_resize = Repertoire_utilisateur & "Photo_resize.png"
+        Masque_def = Repertoire_utilisateur & "MASK_special.jpg"
+
+        'Polices installees
+        Fonts = New System.Drawing.Text.InstalledFontCollection().Families
+        Nb_Fonts = Fonts.Length - 1
+
+        'Fond d'ecran du bureau avant tout changement
+        Dim fond As New System.Text.StringBuilder(260)
+        SystemParametersInfo(SPI_GETDESKWALLPAPER, fond.Capacity, fond, 0)
+        Fond_ecran_defaut = fond.ToString
+
+        If lireINI(Fich_Config_INI, "Param", "Ballon_Tip") <> "0" Then
+            INITIALISATION_ZAPWALLPAPER()
+        Else
+            If UpDate_Start Or Not System.IO.File.Exists(Repertoire_utilisateur & Nom_Base_XML) Then
+                Sauvegarder_Configuration(ImageFolder)
+            Else
+                Charger_base()
+            End If
+            If b_Change_Start Then changement_wallpaper()
+        End If
+        If Not StartMin Then WindowState = FormWindowState.Normal
+        Actualiser_Affichage_Temps(True)
+    End Sub
+
+    'OK
+    '---------------------------------------------
+    'TIMER : CHANGEMENT AUTOMATIQUE ET CARILLON
+    '---------------------------------------------
+    Private Sub tmTime_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+        t_change += 1
+        If AutoChangement And Not b_ACTION_EN_COURS Then
+            ' c_temps est en minutes (Choix_temps 0) ou en secondes (Choix_temps 1)
+            If (Choix_temps = 0 And t_change >= c_temps * 60) Or (Choix_temps = 1 And t_change >= c_temps) Then
+                changement_wallpaper()
+                t_change = 0
+            End If
+        End If
+        If JouerSon_Clock And Now.Minute = 0 And Now.Second = 0 And System.IO.File.Exists(Repertoire_application + "CARILLON.WAV") Then
+            My.Computer.Audio.Play(Repertoire_application + "CARILLON.WAV")
+        End If
+    End Sub
+
+    'OK
+    '---------------------------------------------
     ' OS LANGUAGE
     '---------------------------------------------
     Private Function GetOSLanguage() As String

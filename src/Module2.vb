@@ -62,17 +62,19 @@ Module Module2
     '===================
     '==== Extern des fonctions ====
 
-    Private Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" _
-    (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, _
+    <DllImport("kernel32", CharSet:=CharSet.Ansi, EntryPoint:="GetPrivateProfileStringA")> _
+    Private Function GetPrivateProfileString(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, _
      ByVal lpReturnedString As StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+    End Function
 
     ''' <summary>
     ''' The "A" entry points pass strings through the system ANSI code page, so characters outside
     ''' it are not kept exactly.
     ''' </summary>
-    Private Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" _
-    (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, _
+    <DllImport("kernel32", CharSet:=CharSet.Ansi, EntryPoint:="WritePrivateProfileStringA")> _
+    Private Function WritePrivateProfileString(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, _
      ByVal lpFileName As String) As Integer
+    End Function
 
     ''' <summary>
     ''' Writes every user option to the "Param" section, one file write per key. Booleans are stored

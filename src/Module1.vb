@@ -169,9 +169,9 @@ Module Module1
             Form3.Afficher_Info_bulle(Lang_Form1(3), Str(nb_images))
             Exit Sub
         End If
-        ' Au plus un tour de la liste, pour passer les images au format portrait
+        ' Au plus un tour de la liste (apres le premier tirage au hasard), pour passer les images au format portrait
         For essai As Integer = 1 To nb_images
-            If AutoAleatoire And sens > 0 Then
+            If AutoAleatoire And sens > 0 And essai = 1 Then
                 s_image_index = Hasard.Next(1, nb_images + 1)
             ElseIf sens > 0 Then
                 If s_image_index >= nb_images Then s_image_index = 1 Else s_image_index += 1

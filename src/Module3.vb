@@ -65,19 +65,19 @@ Module Module3
     End Sub
 
     Public Sub Masque_transparent(ByVal W As Integer, ByVal H As Integer)
-        image_convert("-size " & W & "x" & H & " " & "xc:transparent " & """" & Repertoire_utilisateur & "MASK_transparent.png")
+        image_convert("-size " & W & "x" & H & " " & "xc:transparent " & """" & Repertoire_utilisateur & "MASK_transparent.png" & """")
     End Sub
 
     Public Sub Masque_Noir(ByVal W As Integer, ByVal H As Integer)
-        image_convert("-size " & W & "x" & H & " " & "xc:blue " & """" & Repertoire_utilisateur & "MASK_noir.jpg")
+        image_convert("-size " & W & "x" & H & " " & "xc:blue " & """" & Repertoire_utilisateur & "MASK_noir.jpg" & """")
     End Sub
 
     Public Sub Masque_Special(ByVal W As Integer, ByVal H As Integer)
-        image_convert("-size " & W & "x" & H & " " & "gradient:gray80-black " & """" & Repertoire_utilisateur & "MASK_special.jpg")
+        image_convert("-size " & W & "x" & H & " " & "gradient:gray80-black " & """" & Repertoire_utilisateur & "MASK_special.jpg" & """")
     End Sub
 
     Public Sub Masque_blanc(ByVal W As Integer, ByVal H As Integer)
-        image_convert("-size " & W & "x" & H & " " & "xc:white " & """" & Repertoire_utilisateur & "MASK_blanc.jpg")
+        image_convert("-size " & W & "x" & H & " " & "xc:white " & """" & Repertoire_utilisateur & "MASK_blanc.jpg" & """")
     End Sub
 
     Public Sub Effet_Around(ByVal Source_path As String, ByVal DestinationPath As String)
@@ -409,10 +409,10 @@ Module Module3
                 Else
                     Masque_Special(desktopW, desktopH)
                 End If
-                image_composite("""" & Source_path & """" & " " & """" & Masque_def & """" & " " & "-gravity center " & """" & Destination_path)
+                image_composite("""" & Source_path & """" & " " & """" & Masque_def & """" & " " & "-gravity center " & """" & Destination_path & """")
                 ' The banner is laid bottom-left over the composed wallpaper, rewriting
                 ' Destination_path in place. It must come after the first composite.
-                image_composite("""" & Fond_filtre & """" & " " & "-gravity SouthWest " & """" & Destination_path & """" & " " & """" & Destination_path)
+                image_composite("""" & Fond_filtre & """" & " " & "-gravity SouthWest " & """" & Destination_path & """" & " " & """" & Destination_path & """")
             Else
 
                 ' On this path an existing MASK_special.jpg is reused and is rebuilt only when
@@ -424,7 +424,7 @@ Module Module3
                         Masque_Special(desktopW, desktopH)
                     End If
                 End If
-                image_composite("""" & Source_path & """" & " " & """" & Masque_def & """" & " " & "-gravity center " & """" & Destination_path)
+                image_composite("""" & Source_path & """" & " " & """" & Masque_def & """" & " " & "-gravity center " & """" & Destination_path & """")
 
             End If
         Catch ex As Exception

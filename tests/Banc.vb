@@ -26,7 +26,7 @@ Public MustInherit Class Banc
     End Property
 
     Protected Sub Demarrer()
-        ZWPClassic.My.Forms.Form3 = Nothing
+        Arreter()
         Principal.Show()
         Application.DoEvents()
     End Sub
@@ -71,6 +71,12 @@ Public MustInherit Class Banc
         For Each ouvert As Form In Application.OpenForms.Cast(Of Form).ToArray
             If ouvert IsNot Principal Then ouvert.Close()
         Next
+        Arreter()
+    End Sub
+
+    ' Mono's NotifyIcon, once it showed a balloon, must be hidden before it is disposed.
+    Private Sub Arreter()
+        Principal.ntInc.Visible = False
         ZWPClassic.My.Forms.Form3 = Nothing
     End Sub
 End Class

@@ -11,12 +11,6 @@ Public MustInherit Class Banc
         Directory.CreateDirectory(Dossier)
         Environment.SetEnvironmentVariable("HOME", Dossier)
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Dossier, ".config"))
-        Environment.SetEnvironmentVariable("XDG_OPEN_LOG", Path.Combine(Dossier, "xdg-open.log"))
-        ' stubs/xdg-open is copied beside the tests
-        Dim chemin As String = Environment.GetEnvironmentVariable("PATH")
-        If Not chemin.StartsWith(AppDomain.CurrentDomain.BaseDirectory) Then
-            Environment.SetEnvironmentVariable("PATH", AppDomain.CurrentDomain.BaseDirectory & ":" & chemin)
-        End If
     End Sub
 
     Protected ReadOnly Property Principal As Form3
@@ -51,6 +45,11 @@ Public MustInherit Class Banc
         Next
         Return dossier_images
     End Function
+
+    ' A click as the user makes it, for controls that have no PerformClick.
+    Protected Sub Cliquer(ByVal controle As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(controle, {EventArgs.Empty})
+    End Sub
 
     Protected Sub Attendre(ByVal secondes As Double)
         Dim fin As Date = Now.AddSeconds(secondes)

@@ -27,4 +27,63 @@ Public Class DemarrageTests
         Assert.Equal(30, TempsChange)
         Assert.Equal(30, c_temps)
     End Sub
+
+    <Fact>
+    Public Sub Le_dialogue_ferme_sauve_ce_que_le_demarrage_suivant_relit()
+        Demarrer()
+        Principal.OptionsToolStripMenuItem.PerformClick()
+        Dim options As Form2 = ZWPClassic.My.Forms.Form2
+        options.chkAleatoire.Checked = True
+        options.chkNonFormatPortrait.Checked = True
+        options.btn_Valider.PerformClick()
+        Assert.False(Form2_open)
+        Assert.Equal("True", Valeur("Param", "NonFormatPortrait"))
+        AutoAleatoire = False
+        NonFormatPortrait = False
+        Demarrer()
+        Assert.True(AutoAleatoire)
+        Principal.OptionsToolStripMenuItem.PerformClick()
+        Assert.True(ZWPClassic.My.Forms.Form2.chkNonFormatPortrait.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub Quitter_sauve_et_remet_le_fond_du_bureau_du_demarrage()
+        SystemParametersInfo(SPI_SETDESKWALLPAPER, 0, "/usr/share/images/origine.png", 0)
+        Demarrer()
+        Sauvegarder_Configuration(Images("photos", "1.png:300x200:Red"))
+        ZapWallPaper()
+        Assert.Equal(WallPaper, Fond_du_bureau())
+        DisplayDefWallpaper = True
+        Delay_reel = 7
+        Dim icone As NotifyIcon = Principal.ntInc
+        Quitter()
+        Assert.Equal("/usr/share/images/origine.png", Fond_du_bureau())
+        Assert.Equal("7", Valeur("Param", "Delay"))
+        Assert.False(icone.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub Regles_INI_defaut_ecrit_et_cles_espacees()
+        Demarrer()
+        Dim fichier As String = Path.Combine(Dossier, "essai.ini")
+        Assert.Equal("12", lireINI_DEF(fichier, "Param", "Absent", "12"))
+        Assert.Equal("12", lireINI(fichier, "Param", "Absent"))
+        ' ecrireINI_utilisateur writes the key "ResolutionMAX " with a space
+        ResolutionMAX = 7
+        ecrireINI_utilisateur()
+        Demarrer()
+        Assert.Equal(7, ResolutionMAX)
+    End Sub
+
+    <Fact>
+    Public Sub La_case_de_demarrage_automatique_ecrit_puis_efface_la_cle_Run()
+        Dim run As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
+        Demarrer()
+        Principal.OptionsToolStripMenuItem.PerformClick()
+        Dim options As Form2 = ZWPClassic.My.Forms.Form2
+        Cliquer(options.chkAutoStart)
+        Assert.Equal(Application.ExecutablePath, run.GetValue("ZWPClassic"))
+        Cliquer(options.chkAutoStart)
+        Assert.Equal("", run.GetValue("ZWPClassic"))
+    End Sub
 End Class

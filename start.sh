@@ -4,7 +4,7 @@
 set -e
 cd "$(dirname "$0")"
 dotnet build src/ZWPClassic.vbproj -o out/app -nologo -v q
-export PATH="$PWD/stubs:$PATH" MONO_IOMAP=all
+export MONO_IOMAP=all
 # Windows always has the registry's Run key; Mono's registry (files under ~/.mono) gets it here.
 mkdir -p "$HOME/.mono/registry/CurrentUser/software/microsoft/windows/currentversion/run"
 if [ -z "$DISPLAY" ]; then

@@ -48,7 +48,8 @@ Public Class DemarrageTests
 
     <Fact>
     Public Sub Quitter_sauve_et_remet_le_fond_du_bureau_du_demarrage()
-        SystemParametersInfo(SPI_SETDESKWALLPAPER, 0, "/usr/share/images/origine.png", 0)
+        Dim origine As String = Images("bureau", "origine.png:30x20:Gray") & "origine.png"
+        SystemParametersInfo(SPI_SETDESKWALLPAPER, 0, origine, 0)
         Demarrer()
         Sauvegarder_Configuration(Images("photos", "1.png:300x200:Red"))
         ZapWallPaper()
@@ -56,8 +57,9 @@ Public Class DemarrageTests
         DisplayDefWallpaper = True
         Delay_reel = 7
         Dim icone As NotifyIcon = Principal.ntInc
-        Quitter()
-        Assert.Equal("/usr/share/images/origine.png", Fond_du_bureau())
+        ' closing the main form ends in Quitter, as the Quit item does
+        Principal.Close()
+        Assert.Equal(origine, Fond_du_bureau())
         Assert.Equal("7", Valeur("Param", "Delay"))
         Assert.False(icone.Visible)
     End Sub

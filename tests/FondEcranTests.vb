@@ -62,7 +62,7 @@ Public Class FondEcranTests
         Choix_temps = 1
         TempsChange = 2
         Principal.Actualiser_Affichage_Temps(True)
-        Assert.Equal(Principal.ntInc.Icon.Handle, Principal.ntInc.Icon.Handle)
+        Assert.Equal("ZapWallPaper - Automatic change ~2 min", Principal.ntInc.Text)
         Attendre(1.2)
         Assert.Equal(1, s_image_index)
         Attendre(2)

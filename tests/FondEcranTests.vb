@@ -60,12 +60,14 @@ Public Class FondEcranTests
         s_image_index = 1
         AutoChangement = True
         Choix_temps = 1
-        TempsChange = 2
+        TempsChange = 3
         Principal.Actualiser_Affichage_Temps(True)
-        Assert.Equal("ZapWallPaper - Automatic change ~2 min", Principal.ntInc.Text)
-        Attendre(1.2)
+        t_change = 0
+        Assert.Equal("ZapWallPaper - Automatic change ~3 min", Principal.ntInc.Text)
+        ' at most two ticks, then at least three and at most five
+        Attendre(1.5)
         Assert.Equal(1, s_image_index)
-        Attendre(2)
+        Attendre(3)
         Assert.Equal(2, s_image_index)
     End Sub
 

@@ -179,8 +179,10 @@ Module Module1
                 If s_image_index <= 1 Or s_image_index > nb_images Then s_image_index = nb_images Else s_image_index -= 1
             End If
             s_image = xFile_image.GetElementValue("xml/Chemin", "Img" & s_image_index, "")
-            Dim taille() As String = Split(Size_Image(s_image), "x")
-            If Not NonFormatPortrait OrElse taille.Length < 2 OrElse CInt(taille(1)) <= CInt(taille(0)) Then
+            ' La taille n'est lue que pour passer les images au format portrait
+            Dim taille() As String = {}
+            If NonFormatPortrait Then taille = Split(Size_Image(s_image), "x")
+            If taille.Length < 2 OrElse CInt(taille(1)) <= CInt(taille(0)) Then
                 SetWallpaper(s_image, True)
                 NomFichier_en_fond_ecran = Path.GetFileName(s_image)
                 ecrireINI(Fich_Config_INI, "Index", "NUM", Str(s_image_index))

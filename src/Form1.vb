@@ -143,8 +143,11 @@ Public Class Form1
         Try
             If IO.File.Exists(nomfichier) Then
 
-                ' Image.FromFile keeps the file open for as long as the returned Image lives.
+                ' Image.FromFile keeps the file open for as long as the returned Image lives, so the
+                ' thumbnail it replaces is disposed.
+                Dim ancienne As System.Drawing.Image = picImg.Image
                 picImg.Image = System.Drawing.Image.FromFile(nomfichier)
+                If ancienne IsNot Nothing Then ancienne.Dispose()
                 TSSL_NomFichier_en_fond_ecran.Text = Path.GetFileName(nomfichier)
                 SetProcessWorkingSetSize()
             Else
@@ -342,6 +345,7 @@ Public Class Form1
 
         Catch ex As Exception
             Form3.Afficher_Info_bulle(Lang_Message(5), ex.Message)
+            TSB_Localiser.Enabled = True
         End Try
 
     End Sub

@@ -341,7 +341,7 @@ Public Class Form2
                 For i As Integer = 1 To 59
                     ComboBox_Temps.Items.Add(CStr(i))
                 Next
-                If ComboBox_Temps.Items(4).ToString >= CStr(TempsChange) Then
+                If CInt(ComboBox_Temps.Items(0).ToString) <= TempsChange Then
                     ComboBox_Temps.Text = TempsChange
                 Else
                     ComboBox_Temps.SelectedIndex = 4
@@ -352,7 +352,7 @@ Public Class Form2
                 For i As Integer = 10 To 59
                     ComboBox_Temps.Items.Add(CStr(i))
                 Next
-                If ComboBox_Temps.Items(0).ToString >= CStr(TempsChange) Then
+                If CInt(ComboBox_Temps.Items(0).ToString) <= TempsChange Then
                     ComboBox_Temps.Text = TempsChange
                 Else
                     ComboBox_Temps.SelectedIndex = 0

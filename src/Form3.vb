@@ -201,6 +201,7 @@ Partial Public Class Form3
                 ' failures are ignored, including a Run key that cannot be opened.
                 reg.SetValue(Application.ProductName, "")
             End If
+            reg.Close()
         Catch ex As Exception
         End Try
     End Sub

@@ -24,15 +24,15 @@ Module Module3
 
     Public Sub image_convert(ByVal arguments As String)
 
+        Dim process As New Process
         Try
-            Dim process As New Process
             process.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             process.StartInfo.FileName = Repertoire_application & "convert.exe"
             process.StartInfo.Arguments = arguments
             If (System.IO.File.Exists(Repertoire_application & "convert.exe")) Then
                 process.Start()
                 ' PriorityClass can only be set once the process is running. If the tool has
-                ' already exited, this throws, and the catch skips WaitForExit and Close.
+                ' already exited, this throws, and the catch skips WaitForExit but still closes it.
                 process.PriorityClass = ProcessPriorityClass.Normal
                 ' This blocks the calling thread until the tool finishes. Callers get no sign of
                 ' failure: a missing executable or any exception leaves the output unwritten
@@ -41,15 +41,15 @@ Module Module3
                 process.Close()
             End If
         Catch ex As Exception
-
+            process.Close()
         End Try
     End Sub
 
 
     Private Sub image_composite(ByVal arguments As String)
 
+        Dim process As New Process
         Try
-            Dim process As New Process
             process.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             process.StartInfo.FileName = Repertoire_application & "composite.exe"
             process.StartInfo.Arguments = arguments
@@ -60,7 +60,7 @@ Module Module3
                 process.Close()
             End If
         Catch ex As Exception
-
+            process.Close()
         End Try
     End Sub
 
@@ -69,7 +69,7 @@ Module Module3
     End Sub
 
     Public Sub Masque_Noir(ByVal W As Integer, ByVal H As Integer)
-        image_convert("-size " & W & "x" & H & " " & "xc:blue " & """" & Repertoire_utilisateur & "MASK_noir.jpg" & """")
+        image_convert("-size " & W & "x" & H & " " & "xc:black " & """" & Repertoire_utilisateur & "MASK_noir.jpg" & """")
     End Sub
 
     Public Sub Masque_Special(ByVal W As Integer, ByVal H As Integer)
@@ -159,6 +159,8 @@ Module Module3
             Dim g As Graphics = Graphics.FromImage(bm2)
 
             g.DrawImage(bm, 0, 0, W, H)
+            g.Dispose()
+            bm.Dispose()
             Form6.PictureBox2.Left = 5
             Form6.PictureBox2.Top = 5
             Form6.PictureBox2.SizeMode = PictureBoxSizeMode.StretchImage
@@ -189,7 +191,7 @@ Module Module3
     End Function
 
     Public Sub Image_resize(ByVal Source_path As String, ByVal W As Integer, ByVal H As Integer, ByVal DestinationPath As String)
-        Dim arguments As String = """" & Source_path & """" & " " & "-size" & " " & W & "x" & H & " " & """" & DestinationPath & """"
+        Dim arguments As String = """" & Source_path & """" & " " & "-resize" & " " & W & "x" & H & " " & """" & DestinationPath & """"
         image_convert(arguments)
     End Sub
 

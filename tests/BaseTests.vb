@@ -40,9 +40,12 @@ Public Class BaseTests
         Principal.OuvrirToolStripMenuItem.PerformClick()
         Dim diaporama As Form1 = ZWPClassic.My.Forms.Form1
         Assert.Equal("Nb : 3", diaporama.TSSL_nb_image.Text)
+        Dim premiere As Image = diaporama.picImg.Image
         diaporama.HSB_Wallpaper.Value = 2
         GetType(ScrollBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(diaporama.HSB_Wallpaper, {New ScrollEventArgs(ScrollEventType.SmallIncrement, 2)})
         Assert.Equal("2.png", diaporama.TSSL_NomFichier_en_fond_ecran.Text)
+        ' the thumbnail it replaced is released
+        Assert.Throws(Of ArgumentException)(Function() premiere.Width)
         diaporama.TSB_Zap.PerformClick()
         Assert.Equal("2", Valeur("Index", "NUM"))
         Assert.Equal("2.png", Valeur("Index", "NAME"))

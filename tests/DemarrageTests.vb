@@ -44,6 +44,15 @@ Public Class DemarrageTests
         Assert.True(AutoAleatoire)
         Principal.OptionsToolStripMenuItem.PerformClick()
         Assert.True(ZWPClassic.My.Forms.Form2.chkNonFormatPortrait.Checked)
+        ZWPClassic.My.Forms.Form2.Close()
+        ' the saved interval stays, in seconds as in minutes
+        For Each choix As Integer() In {New Integer() {1, 30}, New Integer() {0, 7}}
+            Choix_temps = choix(0)
+            TempsChange = choix(1)
+            Principal.OptionsToolStripMenuItem.PerformClick()
+            ZWPClassic.My.Forms.Form2.btn_Valider.PerformClick()
+            Assert.Equal(CStr(choix(1)), Valeur("Param", "TempsChange"))
+        Next
     End Sub
 
     <Fact>
@@ -79,13 +88,15 @@ Public Class DemarrageTests
 
     <Fact>
     Public Sub La_case_de_demarrage_automatique_ecrit_puis_efface_la_cle_Run()
-        Dim run As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run").Close()
+        ' read afresh each time: the program closes its own handle
+        Dim run = Function() Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run").GetValue("ZWPClassic")
         Demarrer()
         Principal.OptionsToolStripMenuItem.PerformClick()
         Dim options As Form2 = ZWPClassic.My.Forms.Form2
         Cliquer(options.chkAutoStart)
-        Assert.Equal(Application.ExecutablePath, run.GetValue("ZWPClassic"))
+        Assert.Equal(Application.ExecutablePath, run())
         Cliquer(options.chkAutoStart)
-        Assert.Equal("", run.GetValue("ZWPClassic"))
+        Assert.Equal("", run())
     End Sub
 End Class

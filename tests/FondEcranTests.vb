@@ -100,5 +100,8 @@ Public Class FondEcranTests
         ResolutionMAX = 5
         SetWallpaper(xFile_image.GetElementValue("xml/Chemin", "Img1", ""), False)
         Assert.Equal(New Size(bureau.Width \ 2, bureau.Height \ 2), Taille(Photo_resize))
+        ' Image_resize fits the picture in the size given
+        Image_resize(xFile_image.GetElementValue("xml/Chemin", "Img1", ""), 150, 100, Photo_resize)
+        Assert.Equal(New Size(150, 100), Taille(Photo_resize))
     End Sub
 End Class

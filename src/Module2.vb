@@ -8,13 +8,12 @@ Module Module2
 
     Public Function lireINI(ByVal fichier As String, ByVal Entete As String, ByVal Variable As String) As String
         Dim Data As String
-        Dim retint As Integer
         Data = Nothing
         Try
             ' The API truncates values longer than the 32768-character buffer.
             Dim sb As New System.Text.StringBuilder(32768)
 
-            retint = Module2.GetPrivateProfileString(Entete, Variable, Data, sb, 32768, fichier)
+            Module2.GetPrivateProfileString(Entete, Variable, Data, sb, sb.Capacity, fichier)
 
             lireINI = sb.ToString()
         Catch
@@ -25,14 +24,13 @@ Module Module2
 
     Public Function lireINI_DEF(ByVal fichier As String, ByVal Entete As String, ByVal Variable As String, ByVal Val_DEF As String) As String
         Dim Data As String
-        Dim retint As Integer
         Data = Nothing
         Try
             Dim sb As New System.Text.StringBuilder(32768)
 
             ' Data is Nothing, so the API's default for a missing key is an empty string, which
             ' the test below detects.
-            retint = Module2.GetPrivateProfileString(Entete, Variable, Data, sb, 32768, fichier)
+            Module2.GetPrivateProfileString(Entete, Variable, Data, sb, sb.Capacity, fichier)
 
             ' VB's = treats Nothing as "", so this is true both when the key is missing and when
             ' its value is empty; either way the default is written back and returned.

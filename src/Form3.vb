@@ -180,7 +180,7 @@ Partial Public Class Form3
         'ON AFFICHE LES OPTIONS
         Afficher_Options()
         'ON AFFICHE LE MESSAGE
-        Afficher_Info_bulle("ZapWallPaper Classic - " + String.Format("{0}", My.Application.Info.Version.ToString), Lang_Form2(17))
+        Afficher_Info_bulle("ZapWallPaper Classic - " + My.Application.Info.Version.ToString, Lang_Form2(17))
         ' Ballon_Tip is written as 0 only after the balloon has been shown.
         ecrireINI(Fich_Config_INI, "Param", "Ballon_Tip", Str(0))
         'ON CHANGE DE WALLPAPER
@@ -546,11 +546,11 @@ Partial Public Class Form3
         Try
             ' Opening a URL this way relies on the shell to start the default browser. Close only
             ' releases the handle and leaves the browser running.
-            Dim test As New Process
-            test.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-            test.StartInfo.FileName = adresse
-            test.Start()
-            test.Close()
+            Dim processus As New Process
+            processus.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+            processus.StartInfo.FileName = adresse
+            processus.Start()
+            processus.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

@@ -120,14 +120,14 @@ Public Class Form2
         cmbResolutionMAX.Items.Add(Lang_Form2(20))
         ' ResolutionMAX stores the list index, not the percentage. Indexes 3 to 10 map to index ×
         ' 10 percent, e.g. 3 → 30% and 10 → 100%.
-        cmbResolutionMAX.Items.Add("30" & "%")
-        cmbResolutionMAX.Items.Add("40" & "%")
-        cmbResolutionMAX.Items.Add("50" & "%")
-        cmbResolutionMAX.Items.Add("60" & "%")
-        cmbResolutionMAX.Items.Add("70" & "%")
-        cmbResolutionMAX.Items.Add("80" & "%")
-        cmbResolutionMAX.Items.Add("90" & "%")
-        cmbResolutionMAX.Items.Add("100" & "%")
+        cmbResolutionMAX.Items.Add("30%")
+        cmbResolutionMAX.Items.Add("40%")
+        cmbResolutionMAX.Items.Add("50%")
+        cmbResolutionMAX.Items.Add("60%")
+        cmbResolutionMAX.Items.Add("70%")
+        cmbResolutionMAX.Items.Add("80%")
+        cmbResolutionMAX.Items.Add("90%")
+        cmbResolutionMAX.Items.Add("100%")
         ' ResolutionMAX must be 0..10, and GRAND, NORMAL and PETIT 0..2, or setting SelectedIndex
         ' throws.
         cmbResolutionMAX.SelectedIndex = ResolutionMAX

@@ -86,12 +86,12 @@ Module Module3
     End Sub
 
     Public Sub Effet_Around_2(ByVal Source_path As String, ByVal DestinationPath As String)
-        Dim arguments As String = """" & Source_path & """" & " " & "( +clone -shave 20x20 -fill gray50 -colorize 100% -mattecolor gray50 -frame 20x20+3+4 -blur 0x2 ) -compose HardLight -composite " & """" & DestinationPath & """" & ""
+        Dim arguments As String = """" & Source_path & """" & " " & "( +clone -shave 20x20 -fill gray50 -colorize 100% -mattecolor gray50 -frame 20x20+3+4 -blur 0x2 ) -compose HardLight -composite " & """" & DestinationPath & """"
         image_convert(arguments)
     End Sub
 
     Public Sub Effet_Around_3(ByVal Source_path As String, ByVal DestinationPath As String)
-        Dim arguments As String = """" & Source_path & """" & " " & "( +clone -alpha extract -virtual-pixel black -spread 70 -blur 0x3 -threshold 10%% -spread 70 -blur 0x.7 ) -alpha off -compose Copy_Opacity -composite " & """" & DestinationPath & """" & ""
+        Dim arguments As String = """" & Source_path & """" & " " & "( +clone -alpha extract -virtual-pixel black -spread 70 -blur 0x3 -threshold 10%% -spread 70 -blur 0x.7 ) -alpha off -compose Copy_Opacity -composite " & """" & DestinationPath & """"
         image_convert(arguments)
     End Sub
 
@@ -104,16 +104,16 @@ Module Module3
             ' The caption is added only when b_FileName is False. When it is True, the name goes
             ' into the separate banner built by Wallpaper_Filtre. The '>' in '120x120>' only
             ' shrinks larger images.
-            arguments = "-caption " & "'" & """" & file & """" & "'" & " " & """" & Source_path & """" & " " & "-thumbnail " & "'120x120>' -font Ravie -gravity center -bordercolor Lavender -background navy  -polaroid -0 " & """" & DestinationPath & """" & ""
+            arguments = "-caption " & "'" & """" & file & """" & "'" & " " & """" & Source_path & """" & " " & "-thumbnail " & "'120x120>' -font Ravie -gravity center -bordercolor Lavender -background navy  -polaroid -0 " & """" & DestinationPath & """"
         Else
-            arguments = """" & Source_path & """" & " " & "-thumbnail " & "'120x120>' -font Ravie -gravity center -bordercolor Lavender -background navy  -polaroid -0 " & """" & DestinationPath & """" & ""
+            arguments = """" & Source_path & """" & " " & "-thumbnail " & "'120x120>' -font Ravie -gravity center -bordercolor Lavender -background navy  -polaroid -0 " & """" & DestinationPath & """"
         End If
 
         image_convert(arguments)
     End Sub
 
     Public Sub Effet_Around_5(ByVal Source_path As String, ByVal DestinationPath As String)
-        Dim arguments As String = """" & Source_path & """" & " " & "( +clone -blur 0x3 +level 20%%,100%% ) ( +clone -gamma 0 -shave 40x40 -bordercolor white -border 40x40 ) -composite ( +clone -gamma 0 -shave 40x40 -bordercolor white -border 1x1 -bordercolor black -border 40x40 ) -compose screen -composite" & " " & """" & DestinationPath & """" & ""
+        Dim arguments As String = """" & Source_path & """" & " " & "( +clone -blur 0x3 +level 20%%,100%% ) ( +clone -gamma 0 -shave 40x40 -bordercolor white -border 40x40 ) -composite ( +clone -gamma 0 -shave 40x40 -bordercolor white -border 1x1 -bordercolor black -border 40x40 ) -compose screen -composite" & " " & """" & DestinationPath & """"
         image_convert(arguments)
     End Sub
 
@@ -237,7 +237,7 @@ Module Module3
         ' keeps whatever the style fields already hold.
         Select Case choix_background
             Case 1
-                file_ini = Repertoire_utilisateur & "title" & CStr(choix_background) & ".ini"
+                file_ini = Repertoire_utilisateur & "title" & choix_background & ".ini"
                 font_size = "32"
                 font_name = "Sneakerhead-BTN-Shadow"
                 font_color1 = "white"
@@ -246,7 +246,7 @@ Module Module3
                 background_color = "black"
                 background_opacity = "2"
             Case 2
-                file_ini = Repertoire_utilisateur & "title" & CStr(choix_background) & ".ini"
+                file_ini = Repertoire_utilisateur & "title" & choix_background & ".ini"
                 font_size = "32"
                 font_name = "Sneakerhead-BTN-Shadow"
                 font_color1 = "white"
@@ -255,7 +255,7 @@ Module Module3
                 background_color = "transparent"
                 background_opacity = "2"
             Case 3
-                file_ini = Repertoire_utilisateur & "title" & CStr(choix_background) & ".ini"
+                file_ini = Repertoire_utilisateur & "title" & choix_background & ".ini"
                 font_size = "22"
                 font_name = "Arial"
                 font_color1 = "black"
@@ -264,7 +264,7 @@ Module Module3
                 background_color = "white"
                 background_opacity = "2"
             Case 4
-                file_ini = Repertoire_utilisateur & "title" & CStr(choix_background) & ".ini"
+                file_ini = Repertoire_utilisateur & "title" & choix_background & ".ini"
                 font_size = "22"
                 font_name = "Arial"
                 font_color1 = "black"
@@ -273,7 +273,7 @@ Module Module3
                 background_color = "yellow"
                 background_opacity = "2"
             Case 5
-                file_ini = Repertoire_utilisateur & "title" & CStr(choix_background) & ".ini"
+                file_ini = Repertoire_utilisateur & "title" & choix_background & ".ini"
                 font_size = "22"
                 font_name = "Arial"
                 font_color1 = "white"
@@ -291,37 +291,37 @@ Module Module3
             'lecture ini, on verifie si existe.
             'Parametres de la police de caracteres et du background (Le but: pouvoir y acceder au préalable et faciliter sa modification)
             font_size = lireINI(file_ini, "Font", "size")
-            If Not font_size <> "" Then
+            If font_size = "" Then
                 font_size = "32"
                 ecrireINI(file_ini, "Font", "size", font_size)
             End If
             font_name = lireINI(file_ini, "Font", "name")
-            If Not font_name <> "" Then
+            If font_name = "" Then
                 font_name = "Sneakerhead-BTN-Shadow"
                 ecrireINI(file_ini, "Font", "name", font_name)
             End If
             font_color1 = lireINI(file_ini, "Font", "color1")
-            If Not font_color1 <> "" Then
+            If font_color1 = "" Then
                 font_color1 = "white"
                 ecrireINI(file_ini, "Font", "color1", font_color1)
             End If
             font_color2 = lireINI(file_ini, "Font", "color2")
-            If Not font_color2 <> "" Then
+            If font_color2 = "" Then
                 font_color2 = "white"
                 ecrireINI(file_ini, "Font", "color2", font_color2)
             End If
             background_size = lireINI(file_ini, "Background", "size")
-            If Not background_size <> "" Then
+            If background_size = "" Then
                 background_size = "85"
                 ecrireINI(file_ini, "Background", "size", background_size)
             End If
             background_color = lireINI(file_ini, "Background", "color")
-            If Not background_color <> "" Then
+            If background_color = "" Then
                 background_color = "black"
                 ecrireINI(file_ini, "Background", "color", background_color)
             End If
             background_opacity = lireINI(file_ini, "Background", "opacity")
-            If Not background_opacity <> "" Then
+            If background_opacity = "" Then
                 background_opacity = "2"
                 ecrireINI(file_ini, "Background", "opacity", background_opacity)
             End If

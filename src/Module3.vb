@@ -6,8 +6,8 @@ Module Module3
     Private font_color1 As String
     Private font_color2 As String
     Private background_size As String
-    Private background_size_div2_1 As String
-    Private background_size_div2_2 As String
+    Private y_texte_ombre As String
+    Private y_texte_net As String
     Private background_color As String
     Private background_opacity As String
     Public Photo_source As String
@@ -337,8 +337,8 @@ Module Module3
         End If
         ' The text baseline y is the font size, so the text sits at the top of the bar. A font of
         ' 32 is drawn at y=32.
-        background_size_div2_1 = font_size
-        background_size_div2_2 = font_size
+        y_texte_ombre = font_size
+        y_texte_net = font_size
     End Sub
 
     Public Sub create_image_title_auto(ByVal Titre_filtre As String)
@@ -363,7 +363,7 @@ Module Module3
         ' the draw primitive. The first text at x=25 is drawn before -blur, so it and the
         ' background come out blurred as a shadow. The second text at x=20 is drawn after the blur
         ' and stays sharp, so the order of these options matters.
-        image_convert("-size " & strWidth & "x" & strHeight & " " & "xc:" & background_color & " -font " & font_name & " -pointsize " & font_size & " -draw " & """" & "text 25," & background_size_div2_1 & " " & "'" & Titre_filtre & "'" & """" & " -channel RGBA -blur 0x6 -fill " & font_color1 & " -stroke " & font_color2 & " -draw " & """" & "text 20," & background_size_div2_2 & " " & "'" & Titre_filtre & "'" & """" & " " & """" & Fond_filtre & """")
+        image_convert("-size " & strWidth & "x" & strHeight & " " & "xc:" & background_color & " -font " & font_name & " -pointsize " & font_size & " -draw " & """" & "text 25," & y_texte_ombre & " " & "'" & Titre_filtre & "'" & """" & " -channel RGBA -blur 0x6 -fill " & font_color1 & " -stroke " & font_color2 & " -draw " & """" & "text 20," & y_texte_net & " " & "'" & Titre_filtre & "'" & """" & " " & """" & Fond_filtre & """")
         'Second step, resize bar if is big string :(
         Image_resize_dim(Fond_filtre, desktopW, strHeight, Fond_filtre_2)
 
@@ -381,7 +381,7 @@ Module Module3
         Titre_filtre = Replace(Titre_filtre, ".", " ")
         Titre_filtre = Replace(Titre_filtre, "'", "`")
 
-        image_convert("-size " & desktopW & "x" & background_size & " " & "xc:" & background_color & " -font " & font_name & " -pointsize " & font_size & " -draw " & """" & "text 25," & background_size_div2_1 & " " & "'" & Titre_filtre & "'" & """" & " -channel RGBA -blur 0x6 -fill " & font_color1 & " -stroke " & font_color2 & " -draw " & """" & "text 20," & background_size_div2_2 & " " & "'" & Titre_filtre & "'" & """" & " " & """" & Fond_filtre & """")
+        image_convert("-size " & desktopW & "x" & background_size & " " & "xc:" & background_color & " -font " & font_name & " -pointsize " & font_size & " -draw " & """" & "text 25," & y_texte_ombre & " " & "'" & Titre_filtre & "'" & """" & " -channel RGBA -blur 0x6 -fill " & font_color1 & " -stroke " & font_color2 & " -draw " & """" & "text 20," & y_texte_net & " " & "'" & Titre_filtre & "'" & """" & " " & """" & Fond_filtre & """")
 
         image_convert("""" & Fond_filtre & """" & " " & "-channel Alpha -evaluate Divide " & background_opacity & " " & """" & Fond_filtre_2 & """")
         ' After this call Fond_filtre names the same file as Fond_filtre_2, so a later call reads

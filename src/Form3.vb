@@ -14,7 +14,6 @@ Partial Public Class Form3
         AddHandler tmTime.Tick, AddressOf tmTime_Tick
     End Sub
 
-    'OK
     '---------------------------------------------
     'DEMARRAGE DE L'APPLICATION
     '---------------------------------------------
@@ -99,7 +98,6 @@ Partial Public Class Form3
         Actualiser_Affichage_Temps(True)
     End Sub
 
-    'OK
     '---------------------------------------------
     'TIMER : CHANGEMENT AUTOMATIQUE ET CARILLON
     '---------------------------------------------
@@ -117,7 +115,6 @@ Partial Public Class Form3
         End If
     End Sub
 
-    'OK
     '---------------------------------------------
     ' OS LANGUAGE
     '---------------------------------------------
@@ -126,7 +123,6 @@ Partial Public Class Form3
         ' display language. The result is a tag such as "fr-FR".
         Return System.Globalization.CultureInfo.InstalledUICulture.IetfLanguageTag
     End Function
-    'OK
     '-----------------------------------------
     'AFFICHER UNE BULLE D'INFORMATION
     '-----------------------------------------
@@ -206,7 +202,6 @@ Partial Public Class Form3
         End Try
     End Sub
 
-    'OK
     '-----------------------------------------
     'AFFICHER LES OPTIONS
     '-----------------------------------------
@@ -249,7 +244,6 @@ Partial Public Class Form3
         QuitterToolStripMenuItem2.Text = Lang_Form3(5)
     End Sub
 
-    'OK
     '---------------------------------------------
     'FERMETURE DE L'APPLICATION
     '---------------------------------------------
@@ -258,7 +252,6 @@ Partial Public Class Form3
         Quitter()
     End Sub
 
-    'OK
     '---------------------------------------------
     'DOUBLE CLIC SUR L'ICONE DANS LA BARRE DES TACHES
     '---------------------------------------------
@@ -279,7 +272,6 @@ Partial Public Class Form3
         End If
     End Sub
 
-    'OK
     '---------------------------------------------
     'CHANGEMENT DE WALLAPAPER
     '---------------------------------------------
@@ -295,7 +287,6 @@ Partial Public Class Form3
         b_ACTION_EN_COURS = False
 
     End Sub
-    'OK
     '---------------------------------------------
     'ACTUALISATION DU OLL DES RESSOURCES
     '---------------------------------------------
@@ -327,7 +318,6 @@ Partial Public Class Form3
         SetProcessWorkingSetSize()
     End Sub
 
-    'OK
     '---------------------------------------------
     'FORMULAIRE -> Change or scan image
     '---------------------------------------------
@@ -340,7 +330,6 @@ Partial Public Class Form3
         End If
     End Sub
 
-    'OK
     '---------------------------------------------
     'FORMULAIRE -> OPTIONS
     '---------------------------------------------
@@ -352,7 +341,6 @@ Partial Public Class Form3
         End If
     End Sub
 
-    'OK
     '----------------------------------------------
     'FORMULAIRE -> A PROPOS
     '----------------------------------------------
@@ -360,7 +348,6 @@ Partial Public Class Form3
         About.Show()
     End Sub
 
-    'OK
     '---------------------------------------------
     'CHANGEMENT DE LANGUE
     '---------------------------------------------
@@ -389,7 +376,6 @@ Partial Public Class Form3
         End If
     End Sub
 
-    'OK
     '------------------------------------------
     'OPTION -> ENGLISH
     '------------------------------------------
@@ -399,7 +385,6 @@ Partial Public Class Form3
         INIT_Langue()
     End Sub
 
-    'OK
     '------------------------------------------
     'OPTION -> FRENCH
     '------------------------------------------
@@ -408,7 +393,6 @@ Partial Public Class Form3
         INIT_Langue()
     End Sub
 
-    'OK
     '------------------------------------------
     'OPTION -> SPANISH
     '------------------------------------------
@@ -417,7 +401,6 @@ Partial Public Class Form3
         INIT_Langue()
     End Sub
 
-    'OK
     '------------------------------------------
     'OPTION -> ITALIAN
     '------------------------------------------
@@ -427,7 +410,6 @@ Partial Public Class Form3
     End Sub
 
 
-    'OK
     '------------------------------------------
     'OPTION -> DEUTSH
     '------------------------------------------
@@ -436,7 +418,6 @@ Partial Public Class Form3
         INIT_Langue()
     End Sub
 
-    'OK
     '----------------------------------------------
     'FORMULAIRE -> QUITTER
     '----------------------------------------------
@@ -444,7 +425,6 @@ Partial Public Class Form3
         Quitter()
     End Sub
 
-    'OK
     '---------------------------------------------------
     'OPTION -> Jouer le son de l'horloge
     '---------------------------------------------------
@@ -458,7 +438,6 @@ Partial Public Class Form3
         ClockToolStripMenuItem.Checked = JouerSon_Clock
     End Sub
 
-    'OK
     '--------------------------------------------------
     'OPTION -> Jouer un son lors du changement d'image
     '--------------------------------------------------
@@ -471,7 +450,6 @@ Partial Public Class Form3
         WallpaperToolStripMenuItem.Checked = JouerSon_Wallpaper
     End Sub
 
-    'OK
     '-------------------------------------------
     'OPTION -> changer de wallpaper
     '-------------------------------------------
@@ -480,7 +458,6 @@ Partial Public Class Form3
         changement_wallpaper()
     End Sub
 
-    'OK
     '-------------------------------------------
     'PREVIOUS IMAGE 
     '-------------------------------------------
@@ -494,7 +471,6 @@ Partial Public Class Form3
         End If
     End Sub
 
-    'OK
     '-------------------------------------------
     'FONCTION ZOUTILS -> Actif/desactif le changement automatique
     '-------------------------------------------
@@ -509,7 +485,6 @@ Partial Public Class Form3
         Actualiser_Affichage_Temps(True)
     End Sub
 
-    'OK
     '-------------------------------------------
     'FONCTION ZOUTILS -> Actif/desactif le changement aleatoire
     '-------------------------------------------
@@ -522,7 +497,6 @@ Partial Public Class Form3
         Actualiser_Affichage_Temps(True)
     End Sub
 
-    'OK
     '-------------------------------------------
     'FONCTION ZOUTILS -> MISE A JOUR DE LA BASE DE DONNEES
     '-------------------------------------------
@@ -538,7 +512,6 @@ Partial Public Class Form3
         Actualiser_Affichage_Temps(True)
     End Sub
 
-    'OK
     '-------------------------------------------
     'VISITER LE SITE INTERNET
     '-------------------------------------------
